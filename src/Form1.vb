@@ -12,6 +12,99 @@ Public Class Form1
     '■イベントハンドラ
     '
 
+    'フォームロード
+    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+
+        'ポート名
+        For Each name As String In SerialPort.GetPortNames()
+            cmbPortName.Items.Add(name)
+        Next
+        If cmbPortName.Items.Count > 0 Then cmbPortName.SelectedIndex = 0
+
+        'ボーレート
+        For Each rate As Integer In New Integer() {4800, 9600, 19200, 38400, 57600, 115200}
+            Dim objBaudRate As New BuadRateItem
+            objBaudRate.NAME = rate.ToString()
+            objBaudRate.BAUDRATE = rate
+            cmbBaudRate.Items.Add(objBaudRate)
+        Next
+        cmbBaudRate.SelectedIndex = 1
+
+        'ハンドシェイク
+        For Each value As Handshake In [Enum].GetValues(GetType(Handshake))
+            Dim objHandShake As New HandShakeItem
+            objHandShake.NAME = value.ToString()
+            objHandShake.HANDSHAKE = value
+            cmbHandShake.Items.Add(objHandShake)
+        Next
+        cmbHandShake.SelectedIndex = 0
+
+        'パリティ
+        For Each value As Parity In [Enum].GetValues(GetType(Parity))
+            Dim objPartyBit As New ParityItem
+            objPartyBit.NAME = value.ToString()
+            objPartyBit.DataSize = value
+            CmbPartyBit.Items.Add(objPartyBit)
+        Next
+        CmbPartyBit.SelectedIndex = 0
+
+        'ストップビット（StopBits.None はポートが受け付けない）
+        Dim stopNames() As String = {"1", "1.5", "2"}
+        Dim stopValues() As StopBits = {StopBits.One, StopBits.OnePointFive, StopBits.Two}
+        For i As Integer = 0 To stopNames.Length - 1
+            Dim objStopBit As New StopBitsItem
+            objStopBit.NAME = stopNames(i)
+            objStopBit.StopBit = stopValues(i)
+            CmbStopBits.Items.Add(objStopBit)
+        Next
+        CmbStopBits.SelectedIndex = 0
+
+        'エンコード
+        Dim encNames() As String = {"ASCII", "SJIS", "UTF8"}
+        Dim encCodes() As String = {"us-ascii", "shift_jis", "utf-8"}
+        For i As Integer = 0 To encNames.Length - 1
+            Dim objEncode As New EncodeItem
+            objEncode.NAME = encNames(i)
+            objEncode.Encode = System.Text.Encoding.GetEncoding(encCodes(i))
+            CmbEncode.Items.Add(objEncode)
+        Next
+        CmbEncode.SelectedIndex = 0
+
+        'Cresson cmd
+        Dim Cressen As CressonCmdItem
+
+        Cressen = New CressonCmdItem
+        Cressen.NAME = "VER"
+        Cressen.leng = 0
+        Cressen.CmdCode(0) = "VER"
+        Cressen.Enhance = False
+        Cressen.CmdComment1 = "バージョン"
+        Cressen.CmdComment2 = "コントローラのバージョンを読み出します。"
+        CmbCressonCmd.Items.Add(Cressen)
+
+        Cressen = New CressonCmdItem
+        Cressen.NAME = "SPD"
+        Cressen.leng = 1
+        Cressen.CmdCode(0) = "SPD"
+        Cressen.CmdCode(1) = " "
+        Cressen.Enhance = True
+        Cressen.CmdComment1 = "速度設定"
+        Cressen.CmdComment2 = "ENに入力した値を速度として設定します。"
+        CmbCressonCmd.Items.Add(Cressen)
+
+        Cressen = New CressonCmdItem
+        Cressen.NAME = "STOP"
+        Cressen.leng = 0
+        Cressen.CmdCode(0) = "STOP"
+        Cressen.Enhance = False
+        Cressen.CmdComment1 = "停止"
+        Cressen.CmdComment2 = "動作中の軸を停止します。"
+        CmbCressonCmd.Items.Add(Cressen)
+
+        CmbCressonCmd.SelectedIndex = 0
+
+    End Sub
+
     'フォームクローズ
     Private Sub Form1_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
 
@@ -100,6 +193,7 @@ Public Class Form1
                 MsgBox(ex.Message)
                 '失敗した場合は元に戻す。
                 ConnectButton.Text = "接続"
+                SndButton.Enabled = False
 
                 ' On failure every setting is unlocked again so the user can change it and retry.
                 cmbBaudRate.Enabled = True
@@ -110,6 +204,33 @@ Public Class Form1
                 CmbStopBits.Enabled = True
             End Try
         End If
+
+    End Sub
+
+    '送信ボタン　クリック
+    Private Sub SndButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Dim Cressen As CressonCmdItem = CmbCressonCmd.SelectedItem
+        Dim data As String = ""
+
+        'コマンドコード
+        For i As Integer = 0 To Cressen.leng
+            data &= Cressen.CmdCode(i)
+        Next
+
+        '拡張EN
+        If Cressen.Enhance Then data &= TB_CRESSONEN.Text
+
+        '改行コード
+        If Ckb_CR.Checked Then data &= vbCr
+        If Ckb_LF.Checked Then data &= vbLf
+
+        Try
+            'シリアルポート送信
+            SerialPort1.Write(data)
+            SndTextBox.AppendText(data)
+        Catch ex As Exception
+            MsgBox(ex.Message)
+        End Try
 
     End Sub
 
