@@ -245,8 +245,8 @@ Public Class Form1
         Try
             Dim data As String = SerialPort1.ReadExisting()
             ' Controls may only be touched on the UI thread, so the text is marshalled there.
-            ' Invoke waits until it has been appended.
-            Me.Invoke(New Delegate_RcvDataToTextBox(AddressOf RcvDataToTextBox), data)
+            ' BeginInvoke does not wait for it, as Close on the UI thread may be waiting for this handler.
+            Me.BeginInvoke(New Delegate_RcvDataToTextBox(AddressOf RcvDataToTextBox), data)
 
         Catch ex As Exception
             MsgBox(ex.Message)

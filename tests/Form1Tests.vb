@@ -187,6 +187,22 @@ Public Class Form1Tests
         Assert.Equal(first & "1200" & vbCrLf & second & vbLf, SendAndEcho(second & vbLf))
     End Sub
 
+    ' On Windows the port's Close waits, on the UI thread, for a running DataReceived handler,
+    ' so the handler must not wait for the UI thread in turn.
+    <Fact>
+    Public Sub DataReceivedReturnsWhileTheUiThreadWaitsForIt()
+        Connect()
+        ChooseCommand(False)
+        CType(Find("SndButton"), Button).PerformClick()
+        Dim sent As String = Find("SndTextBox").Text
+        Dim handler As MethodInfo = GetType(Form1).GetMethod("SerialPort1_DataReceived", BindingFlags.Instance Or BindingFlags.NonPublic)
+        Dim receiving As New Threading.Thread(Sub() handler.Invoke(form, New Object() {Port(), Nothing}))
+        receiving.Start()
+        Assert.True(receiving.Join(5000))
+        WaitFor(Function() Find("RcvTextBox").Text.EndsWith(sent))
+        Assert.EndsWith(sent, Find("RcvTextBox").Text)
+    End Sub
+
     <Fact>
     Public Sub DisconnectUnlocksTheSettingsAndDisablesSend()
         Connect()
