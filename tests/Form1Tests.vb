@@ -188,17 +188,18 @@ Public Class Form1Tests
     End Sub
 
     ' On Windows the port's Close waits, on the UI thread, for a running DataReceived handler,
-    ' so the handler must not wait for the UI thread in turn.
+    ' so the handler must not wait for the UI thread in turn: while the UI thread is busy, each
+    ' echo is still read as it arrives.
     <Fact>
-    Public Sub DataReceivedReturnsWhileTheUiThreadWaitsForIt()
+    Public Sub DataReceivedGoesOnWhileTheUiThreadIsBusy()
         Connect()
         ChooseCommand(False)
         CType(Find("SndButton"), Button).PerformClick()
+        Threading.Thread.Sleep(500)
+        CType(Find("SndButton"), Button).PerformClick()
+        Threading.Thread.Sleep(500)
+        Assert.Equal(0, Port().BytesToRead)
         Dim sent As String = Find("SndTextBox").Text
-        Dim handler As MethodInfo = GetType(Form1).GetMethod("SerialPort1_DataReceived", BindingFlags.Instance Or BindingFlags.NonPublic)
-        Dim receiving As New Threading.Thread(Sub() handler.Invoke(form, New Object() {Port(), Nothing}))
-        receiving.Start()
-        Assert.True(receiving.Join(5000))
         WaitFor(Function() Find("RcvTextBox").Text.EndsWith(sent))
         Assert.EndsWith(sent, Find("RcvTextBox").Text)
     End Sub
