@@ -23,7 +23,7 @@ Public Class Form1
 
         'ボーレート
         For Each rate As Integer In New Integer() {4800, 9600, 19200, 38400, 57600, 115200}
-            Dim objBaudRate As New BuadRateItem
+            Dim objBaudRate As New BaudRateItem
             objBaudRate.NAME = rate.ToString()
             objBaudRate.BAUDRATE = rate
             cmbBaudRate.Items.Add(objBaudRate)
@@ -152,7 +152,7 @@ Public Class Form1
 
             ' Every settings combo needs a selection before connecting. An empty one gives Nothing
             ' here, and reading its value throws outside the Try below.
-            Dim obj As BuadRateItem
+            Dim obj As BaudRateItem
             obj = cmbBaudRate.SelectedItem
             SerialPort1.BaudRate = obj.BAUDRATE
             cmbBaudRate.Enabled = False
@@ -297,7 +297,7 @@ Public Class Form1
     End Sub
 
     'シリアルポート設定
-    Private Class BuadRateItem
+    Private Class BaudRateItem
         Private m_name As String = ""
         Private m_value As Integer = 0
 
