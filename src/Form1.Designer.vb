@@ -39,7 +39,7 @@ Partial Class Form1
         Me.cmbHandShake = New System.Windows.Forms.ComboBox()
         Me.ConnectButton = New System.Windows.Forms.Button()
         Me.cmbBaudRate = New System.Windows.Forms.ComboBox()
-        Me.CmbPartyBit = New System.Windows.Forms.ComboBox()
+        Me.CmbParityBit = New System.Windows.Forms.ComboBox()
         Me.CmbEncode = New System.Windows.Forms.ComboBox()
         Me.Label_CComment = New System.Windows.Forms.Label()
         Me.GroupBox1 = New System.Windows.Forms.GroupBox()
@@ -151,7 +151,7 @@ Partial Class Form1
         Me.grpSetting.Controls.Add(Me.cmbHandShake)
         Me.grpSetting.Controls.Add(Me.ConnectButton)
         Me.grpSetting.Controls.Add(Me.cmbBaudRate)
-        Me.grpSetting.Controls.Add(Me.CmbPartyBit)
+        Me.grpSetting.Controls.Add(Me.CmbParityBit)
         Me.grpSetting.Controls.Add(Me.CmbEncode)
         Me.grpSetting.Controls.Add(Me.cmbPortName)
         Me.grpSetting.Location = New System.Drawing.Point(16, 16)
@@ -197,14 +197,14 @@ Partial Class Form1
         Me.cmbBaudRate.Size = New System.Drawing.Size(94, 20)
         Me.cmbBaudRate.TabIndex = 1
         '
-        'CmbPartyBit
+        'CmbParityBit
         '
-        Me.CmbPartyBit.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.CmbPartyBit.FormattingEnabled = True
-        Me.CmbPartyBit.Location = New System.Drawing.Point(423, 16)
-        Me.CmbPartyBit.Name = "CmbPartyBit"
-        Me.CmbPartyBit.Size = New System.Drawing.Size(51, 20)
-        Me.CmbPartyBit.TabIndex = 0
+        Me.CmbParityBit.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.CmbParityBit.FormattingEnabled = True
+        Me.CmbParityBit.Location = New System.Drawing.Point(423, 16)
+        Me.CmbParityBit.Name = "CmbParityBit"
+        Me.CmbParityBit.Size = New System.Drawing.Size(51, 20)
+        Me.CmbParityBit.TabIndex = 0
         '
         'CmbEncode
         '
@@ -341,7 +341,7 @@ Partial Class Form1
     Friend WithEvents CmbCressonCmd As System.Windows.Forms.ComboBox
     Friend WithEvents CmbEncode As System.Windows.Forms.ComboBox
     Friend WithEvents CmbStopBits As System.Windows.Forms.ComboBox
-    Friend WithEvents CmbPartyBit As System.Windows.Forms.ComboBox
+    Friend WithEvents CmbParityBit As System.Windows.Forms.ComboBox
     Friend WithEvents RTxtBox_Comment As System.Windows.Forms.RichTextBox
     Friend WithEvents TB_CRESSONEN As System.Windows.Forms.TextBox
     Friend WithEvents Button1 As System.Windows.Forms.Button

@@ -41,12 +41,12 @@ Public Class Form1
 
         'パリティ
         For Each value As Parity In [Enum].GetValues(GetType(Parity))
-            Dim objPartyBit As New ParityItem
-            objPartyBit.NAME = value.ToString()
-            objPartyBit.DataSize = value
-            CmbPartyBit.Items.Add(objPartyBit)
+            Dim objParityBit As New ParityItem
+            objParityBit.NAME = value.ToString()
+            objParityBit.DataSize = value
+            CmbParityBit.Items.Add(objParityBit)
         Next
-        CmbPartyBit.SelectedIndex = 0
+        CmbParityBit.SelectedIndex = 0
 
         'ストップビット（StopBits.None はポートが受け付けない）
         Dim stopNames() As String = {"1", "1.5", "2"}
@@ -139,7 +139,7 @@ Public Class Form1
             cmbBaudRate.Enabled = True
             CmbEncode.Enabled = True
             cmbHandShake.Enabled = True
-            CmbPartyBit.Enabled = True
+            CmbParityBit.Enabled = True
             cmbPortName.Enabled = True
             CmbStopBits.Enabled = True
         Else
@@ -160,9 +160,9 @@ Public Class Form1
             ' Data bits are fixed at 8 and have no setting of their own.
             SerialPort1.DataBits = 8
 
-            Dim objPartyBit As ParityItem = CmbPartyBit.SelectedItem
-            SerialPort1.Parity = objPartyBit.DataSize
-            CmbPartyBit.Enabled = False
+            Dim objParityBit As ParityItem = CmbParityBit.SelectedItem
+            SerialPort1.Parity = objParityBit.DataSize
+            CmbParityBit.Enabled = False
 
             Dim objStopBit As StopBitsItem = CmbStopBits.SelectedItem
             SerialPort1.StopBits = objStopBit.StopBit
@@ -199,7 +199,7 @@ Public Class Form1
                 cmbBaudRate.Enabled = True
                 CmbEncode.Enabled = True
                 cmbHandShake.Enabled = True
-                CmbPartyBit.Enabled = True
+                CmbParityBit.Enabled = True
                 cmbPortName.Enabled = True
                 CmbStopBits.Enabled = True
             End Try

@@ -32,7 +32,7 @@ Public Class Form1Tests
     End Function
 
     Private Function Settings() As ComboBox()
-        Return New ComboBox() {Find("cmbPortName"), Find("cmbBaudRate"), Find("cmbHandShake"), Find("CmbPartyBit"), Find("CmbStopBits"), Find("CmbEncode")}
+        Return New ComboBox() {Find("cmbPortName"), Find("cmbBaudRate"), Find("cmbHandShake"), Find("CmbParityBit"), Find("CmbStopBits"), Find("CmbEncode")}
     End Function
 
     Private Function Port() As SerialPort
