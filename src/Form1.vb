@@ -43,7 +43,7 @@ Public Class Form1
         For Each value As Parity In [Enum].GetValues(GetType(Parity))
             Dim objParityBit As New ParityItem
             objParityBit.NAME = value.ToString()
-            objParityBit.DataSize = value
+            objParityBit.PARITY = value
             CmbParityBit.Items.Add(objParityBit)
         Next
         CmbParityBit.SelectedIndex = 0
@@ -161,7 +161,7 @@ Public Class Form1
             SerialPort1.DataBits = 8
 
             Dim objParityBit As ParityItem = CmbParityBit.SelectedItem
-            SerialPort1.Parity = objParityBit.DataSize
+            SerialPort1.Parity = objParityBit.PARITY
             CmbParityBit.Enabled = False
 
             Dim objStopBit As StopBitsItem = CmbStopBits.SelectedItem
@@ -368,7 +368,7 @@ Public Class Form1
             End Set
         End Property
 
-        Public Property DataSize() As Parity
+        Public Property PARITY() As Parity
             Get
                 Return m_value
             End Get
