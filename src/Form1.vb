@@ -453,7 +453,7 @@ Public Class Form1
         Private c_enh As Boolean
         Private c_comment1 As String
         Private c_comment2 As String
-        Private value_len As String
+        Private value_len As Integer
 
         Public Property NAME() As String
             Get
