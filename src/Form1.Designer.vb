@@ -26,10 +26,10 @@ Partial Class Form1
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(Form1))
         Me.grpSend = New System.Windows.Forms.GroupBox()
         Me.SndTextBox = New System.Windows.Forms.TextBox()
-        Me.Button1 = New System.Windows.Forms.Button()
+        Me.SndClearButton = New System.Windows.Forms.Button()
         Me.SndButton = New System.Windows.Forms.Button()
         Me.grpRecv = New System.Windows.Forms.GroupBox()
-        Me.Button2 = New System.Windows.Forms.Button()
+        Me.RcvClearButton = New System.Windows.Forms.Button()
         Me.RcvTextBox = New System.Windows.Forms.TextBox()
         Me.ExitButton = New System.Windows.Forms.Button()
         Me.SerialPort1 = New System.IO.Ports.SerialPort(Me.components)
@@ -58,7 +58,7 @@ Partial Class Form1
         'grpSend
         '
         Me.grpSend.Controls.Add(Me.SndTextBox)
-        Me.grpSend.Controls.Add(Me.Button1)
+        Me.grpSend.Controls.Add(Me.SndClearButton)
         Me.grpSend.Location = New System.Drawing.Point(8, 181)
         Me.grpSend.Name = "grpSend"
         Me.grpSend.Size = New System.Drawing.Size(592, 200)
@@ -77,14 +77,14 @@ Partial Class Form1
         Me.SndTextBox.Size = New System.Drawing.Size(547, 144)
         Me.SndTextBox.TabIndex = 4
         '
-        'Button1
+        'SndClearButton
         '
-        Me.Button1.Location = New System.Drawing.Point(472, 166)
-        Me.Button1.Name = "Button1"
-        Me.Button1.Size = New System.Drawing.Size(112, 24)
-        Me.Button1.TabIndex = 7
-        Me.Button1.Text = "Clear TX"
-        Me.Button1.UseVisualStyleBackColor = True
+        Me.SndClearButton.Location = New System.Drawing.Point(472, 166)
+        Me.SndClearButton.Name = "SndClearButton"
+        Me.SndClearButton.Size = New System.Drawing.Size(112, 24)
+        Me.SndClearButton.TabIndex = 7
+        Me.SndClearButton.Text = "Clear TX"
+        Me.SndClearButton.UseVisualStyleBackColor = True
         '
         'SndButton
         '
@@ -98,7 +98,7 @@ Partial Class Form1
         '
         'grpRecv
         '
-        Me.grpRecv.Controls.Add(Me.Button2)
+        Me.grpRecv.Controls.Add(Me.RcvClearButton)
         Me.grpRecv.Location = New System.Drawing.Point(8, 387)
         Me.grpRecv.Name = "grpRecv"
         Me.grpRecv.Size = New System.Drawing.Size(592, 229)
@@ -106,14 +106,14 @@ Partial Class Form1
         Me.grpRecv.TabStop = False
         Me.grpRecv.Text = "受信データ"
         '
-        'Button2
+        'RcvClearButton
         '
-        Me.Button2.Location = New System.Drawing.Point(472, 197)
-        Me.Button2.Name = "Button2"
-        Me.Button2.Size = New System.Drawing.Size(112, 24)
-        Me.Button2.TabIndex = 7
-        Me.Button2.Text = "Clea RX"
-        Me.Button2.UseVisualStyleBackColor = True
+        Me.RcvClearButton.Location = New System.Drawing.Point(472, 197)
+        Me.RcvClearButton.Name = "RcvClearButton"
+        Me.RcvClearButton.Size = New System.Drawing.Size(112, 24)
+        Me.RcvClearButton.TabIndex = 7
+        Me.RcvClearButton.Text = "Clea RX"
+        Me.RcvClearButton.UseVisualStyleBackColor = True
         '
         'RcvTextBox
         '
@@ -344,8 +344,8 @@ Partial Class Form1
     Friend WithEvents CmbParityBit As System.Windows.Forms.ComboBox
     Friend WithEvents RTxtBox_Comment As System.Windows.Forms.RichTextBox
     Friend WithEvents TB_CRESSONEN As System.Windows.Forms.TextBox
-    Friend WithEvents Button1 As System.Windows.Forms.Button
-    Friend WithEvents Button2 As System.Windows.Forms.Button
+    Friend WithEvents SndClearButton As System.Windows.Forms.Button
+    Friend WithEvents RcvClearButton As System.Windows.Forms.Button
     Friend WithEvents Ckb_LF As System.Windows.Forms.CheckBox
     Friend WithEvents Ckb_CR As System.Windows.Forms.CheckBox
 

@@ -281,13 +281,13 @@ Public Class Form1
 
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+    Private Sub SndClearButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SndClearButton.Click
 
         SndTextBox.Clear()
     End Sub
 
     '受信データ　クリアボタン
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
+    Private Sub RcvClearButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RcvClearButton.Click
 
         RcvTextBox.Clear()
     End Sub

@@ -130,10 +130,10 @@ Public Class Form1Tests
     Public Sub ClearButtonsEmptyTheirBoxes()
         Find("SndTextBox").Text = "TX"
         Find("RcvTextBox").Text = "RX"
-        CType(Find("Button1"), Button).PerformClick()
+        CType(Find("SndClearButton"), Button).PerformClick()
         Assert.Equal("", Find("SndTextBox").Text)
         Assert.Equal("RX", Find("RcvTextBox").Text)
-        CType(Find("Button2"), Button).PerformClick()
+        CType(Find("RcvClearButton"), Button).PerformClick()
         Assert.Equal("", Find("RcvTextBox").Text)
     End Sub
 
